@@ -11,7 +11,7 @@ Public Class frmProjectViewer
         For index = 0 To files.length - 1
             ' Only the folder name is listed, e.g. "<app>\data\Demo" shows "Demo"; the other
             ' handlers rebuild the full path from it.
-            lstProjects.Items.Add(Replace(files(index), dataPath & "\", ""))
+            lstProjects.Items.Add(Replace(files(index), dataPath & IO.Path.DirectorySeparatorChar, ""))
         Next
     End Sub
 
