@@ -51,4 +51,11 @@ Friend Module TestData
             Directory.CreateDirectory(Path.Combine(strDataDir, strProject))
         Next
     End Sub
+
+    ' The items that a list shows, in its order.
+    Public Function Listed(ByVal lstShown As ListBox) As String()
+        Dim arrItems(lstShown.Items.Count - 1) As String
+        lstShown.Items.CopyTo(arrItems, 0)
+        Return arrItems
+    End Function
 End Module

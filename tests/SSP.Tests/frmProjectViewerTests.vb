@@ -16,8 +16,7 @@ Public Class frmProjectViewerTests
     End Property
 
     Private Function ListedProjects() As String()
-        Dim arrNames(frmProjects.lstProjects.Items.Count - 1) As String
-        frmProjects.lstProjects.Items.CopyTo(arrNames, 0)
+        Dim arrNames() As String = Listed(frmProjects.lstProjects)
         Array.Sort(arrNames)
         Return arrNames
     End Function

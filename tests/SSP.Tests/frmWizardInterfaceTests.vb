@@ -8,12 +8,6 @@ Public Class frmWizardInterfaceTests
         frmMain.Show()
     End Sub
 
-    Private Shared Function Listed(ByVal lstShown As ListBox) As String()
-        Dim arrItems(lstShown.Items.Count - 1) As String
-        lstShown.Items.CopyTo(arrItems, 0)
-        Return arrItems
-    End Function
-
     <Fact>
     Public Sub StartOpensMainWindow()
         Using objProcess As Process = Process.Start(New ProcessStartInfo("mono", "SSP.exe") With {.WorkingDirectory = strAppDir, .UseShellExecute = False})
