@@ -190,9 +190,12 @@ Public Class SCOObjectCollection
 
         For i = 0 To arrFiles.Length - 1
             objFileReader = New IO.FileStream(CStr(arrFiles(i)), IO.FileMode.Open)
-            Me.objSCO = CType(serializer.Deserialize(objFileReader), SCO)
-            Me.Add(objSCO)
-            objFileReader.Close()
+            Try
+                Me.objSCO = CType(serializer.Deserialize(objFileReader), SCO)
+                Me.Add(objSCO)
+            Finally
+                objFileReader.Close()
+            End Try
         Next i
 
         ' GetFiles order is not numeric (10.xml can come before 2.xml), so order is restored from

@@ -23,6 +23,7 @@ Module mBrowseFolder
 
     Private Declare Function SHBrowseForFolder Lib "shell32" (ByRef lpbi As BrowseInfo) As Integer
     Private Declare Function SHGetPathFromIDList Lib "shell32" (ByVal pidList As Integer, ByVal lpBuffer As String) As Integer
+    Private Declare Sub CoTaskMemFree Lib "ole32" (ByVal pv As Integer)
     Private Declare Function lstrcat Lib "kernel32" Alias "lstrcatA" (ByVal lpString1 As String, ByVal lpString2 As String) As Integer
 
     'This will open the file dialog to start in the My Computer selection
@@ -53,6 +54,8 @@ Module mBrowseFolder
             ' next line cuts at the first null.
             sPath = Space$(MAX_PATH)
             SHGetPathFromIDList(lpIDList, sPath)
+            ' The shell allocates the ID list, and the caller frees it.
+            CoTaskMemFree(lpIDList)
             sPath = Left$(sPath, InStr(sPath, vbNullChar) - 1)
         Else
             sPath = ""
