@@ -15,8 +15,6 @@ Public Class SCOObjectCollection
 
     Public Function Update(ByVal strActivityId As String, ByVal strHref As String, ByVal strCourseTitle As String, ByVal strDataFromLms As String, ByVal strTitle As String, ByVal strParameters As String, ByVal strPassingScore As String, ByVal strTimeLimitAction As String, ByVal intCurrentIndex As Integer) As Boolean
         Dim objThisEnum As IEnumerator
-        Dim intIndex As Integer
-        Dim objLocal As SCO
 
         ' A blank title only shows the message; the update still runs, and exportSCOData writes
         ' nothing for an empty name.
@@ -26,14 +24,13 @@ Public Class SCOObjectCollection
         End If
 
         objThisEnum = GetEnumerator()
-        'Standard search algorithmw with enumerator.MoveNext
+        'Standard search algorithm with enumerator.MoveNext
         While objThisEnum.MoveNext
             objSCO = CType(objThisEnum.Current, SCO)
             ' Every entry with this ActivityId is updated, not just the first. Empty strings and
             ' an index of -1 leave a field unchanged.
             If strActivityId = objSCO.ActivityId Then
-                objLocal = objSCO
-                With objLocal
+                With objSCO
                     If strActivityId <> "" Then .ActivityId = strActivityId
                     If strDataFromLms <> "" Then .DataFromLMS = strDataFromLms
                     If strHref <> "" Then .Href = strHref
@@ -44,7 +41,6 @@ Public Class SCOObjectCollection
                     If intCurrentIndex <> -1 Then .CurrentIndex = intCurrentIndex
                 End With
             End If
-            intIndex += 1
         End While
         ' Sorting before export makes the file numbers 0.xml, 1.xml and so on follow CurrentIndex
         ' order.
@@ -69,11 +65,10 @@ Public Class SCOObjectCollection
 
     Public Function LookUpByActivityId(ByVal strActivityId As String, ByVal strReturn As String) As String
         Dim objThisEnum As IEnumerator
-        Dim intIndex As Integer
 
         objThisEnum = GetEnumerator()
 
-        'Standard search algorithmw with enumerator.MoveNext
+        'Standard search algorithm with enumerator.MoveNext
         Try
             While objThisEnum.MoveNext
                 objSCO = CType(objThisEnum.Current, SCO)
@@ -83,7 +78,6 @@ Public Class SCOObjectCollection
                             Return objSCO.Href
                     End Select
                 End If
-                intIndex += 1
             End While
         Catch ex As Exception
         End Try
@@ -99,7 +93,6 @@ Public Class SCOObjectCollection
 
     Public Function Fill(ByVal strActivityId As String, ByVal strDataFromLms As String, ByVal strHref As String, ByVal strTitle As String, ByVal strParameters As String, ByVal strPassingScore As String, ByVal strTimeLimitAction As String, ByVal intCurrentIndex As Integer) As Integer
         Dim objLocal As SCO
-        Dim intReturnValue As Integer = 0
 
         objLocal = New SCO
         With objLocal
@@ -113,17 +106,14 @@ Public Class SCOObjectCollection
             .CurrentIndex = intCurrentIndex
         End With
         Add(objLocal)
-        intReturnValue += 1
-        Return intReturnValue
+        Return 1
     End Function
 
     Public Function exportSCOData(ByVal strFileName As String) As String
         Dim objFileWriter As Object
         Dim strMainPath As String
         Dim fil As String
-        Dim strNewPath As String
         If strFileName <> "" Then
-            strNewPath = ""
             strMainPath = My.Application.Info.DirectoryPath + "\data\" + strFileName + "\sco"
             If Not IO.Directory.Exists(strMainPath) Then
                 IO.Directory.CreateDirectory(strMainPath)
@@ -142,7 +132,7 @@ Public Class SCOObjectCollection
             If Not (List.Count = 0) Then
                 Dim inc As Integer
                 For Each objSCO In Me
-                    Console.WriteLine("   {0}", CType(objSCO, SCO))
+                    Console.WriteLine("   {0}", objSCO)
                     serializer = New System.Xml.Serialization.XmlSerializer(objSCO.GetType())
                     If IO.File.Exists(strMainPath + "\" + inc.ToString() + ".xml") Then
                         Try
@@ -171,13 +161,10 @@ Public Class SCOObjectCollection
     ''' held, which are not cleared.
     ''' </summary>
     Public Function importSCOData(ByVal strFileName As String) As String
-        Dim strFileNodes As String
         Dim arrFiles As Array
         Dim objFileReader As Object
         Dim strMainPath As String
         Dim i As Integer
-
-        strFileNodes = ""
 
         strMainPath = My.Application.Info.DirectoryPath + "\data\" + strFileName + "\sco"
         If IO.Directory.Exists(strMainPath) Then
@@ -201,7 +188,7 @@ Public Class SCOObjectCollection
         ' GetFiles order is not numeric (10.xml can come before 2.xml), so order is restored from
         ' CurrentIndex.
         SortByCurrentIndex()
-        Return strFileNodes
+        Return ""
     End Function
 
     'Custom Sort Helper Code
@@ -222,8 +209,7 @@ Public Class SCOObjectCollection
 
     ' This method is called to sort by current index
     Public Sub SortByCurrentIndex()
-        Dim Temp As New SortHelper()
-        InnerList.Sort(Temp)
+        InnerList.Sort(New SortHelper())
     End Sub
 
 End Class
