@@ -6,9 +6,9 @@ Public Class frmProjectViewer
         lstProjects.Items.Clear()
 
         ' The data folder must exist; GetDirectories throws if it is missing.
-        Dim files As Object = System.IO.Directory.GetDirectories(dataPath)
+        Dim files As String() = System.IO.Directory.GetDirectories(dataPath)
         Dim index As Integer
-        For index = 0 To files.length - 1
+        For index = 0 To files.Length - 1
             ' Only the folder name is listed, e.g. "<app>\data\Demo" shows "Demo"; the other
             ' handlers rebuild the full path from it.
             lstProjects.Items.Add(Replace(files(index), dataPath & IO.Path.DirectorySeparatorChar, ""))
@@ -34,7 +34,7 @@ Public Class frmProjectViewer
 
     Private Sub btnDeleteProject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteProject.Click
         If lstProjects.SelectedIndex <> -1 Then
-            Dim reply As String = MessageBox.Show("Are you sure you want to delete " & lstProjects.SelectedItem.ToString & "?", "Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            Dim reply As DialogResult = MessageBox.Show("Are you sure you want to delete " & lstProjects.SelectedItem.ToString & "?", "Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If reply = DialogResult.No Then
                 Return
             End If

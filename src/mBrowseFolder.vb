@@ -16,7 +16,7 @@ Module mBrowseFolder
         Dim iImage As Integer
     End Structure
 
-    'These are the constants used for the SHBrowseForFolder funtion
+    'These are the constants used for the SHBrowseForFolder function
     Private Const BIF_RETURNONLYFSDIRS As Short = &H1s
     Private Const BIF_DONTGOBELOWDOMAIN As Short = &H2s
     Private Const MAX_PATH As Short = 260s

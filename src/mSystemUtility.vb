@@ -40,13 +40,13 @@ ThisFuncError:
     Public Function GetTheWindowsDirectory() As String
         On Error GoTo ThisFuncError
         Dim strWinDir As String
-        Dim intTemp As Integer
+        Dim intLength As Integer
 
         strWinDir = Space$(250)
         ' The return value is the number of characters copied, without the null. It is 0 on
         ' failure, which yields an empty string.
-        intTemp = GetWindowsDirectory(strWinDir, 250)
-        strWinDir = Left$(strWinDir, intTemp)
+        intLength = GetWindowsDirectory(strWinDir, 250)
+        strWinDir = Left$(strWinDir, intLength)
         GetTheWindowsDirectory = strWinDir
         Exit Function
 

@@ -18,18 +18,18 @@ Class pathLogger
             MessageBox.Show(strPath & " does not exist. Please change the course directory path to an existing path on your hard drive and restart SSP." & vbCr & "The application will now close. No data will be lost.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End
         End If
-        Dim d As DirectoryInfo = New DirectoryInfo(strPath & "\")
+        Dim objDirectory As DirectoryInfo = New DirectoryInfo(strPath & "\")
 
         Try
-            For Each dirInfo As DirectoryInfo In d.GetDirectories()
+            For Each dirInfo As DirectoryInfo In objDirectory.GetDirectories()
                 loopNodes(strPath & "\" & dirInfo.Name)
             Next
 
-            For Each fInfo As FileInfo In d.GetFiles
+            For Each fInfo As FileInfo In objDirectory.GetFiles
                 colFileName.Add(strPath & "\" & fInfo.Name)
             Next
 
-        Catch except As Exception
+        Catch ex As Exception
             ' The error is caught at the failing level, so paths collected so far are kept and
             ' parent folders continue.
             MessageBox.Show("One of the paths within the course directory no longer exists. Please verify the contents of the course directory and try again.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
